@@ -100,7 +100,6 @@ Option Explicit On
     ''' Controls the scheme used for the payment request; the server and path constants carry none.
     ''' </summary>
     Dim UseSSL As Boolean
-    Const PaymentProviderServer As String = "www.vendor.example"
     ''' <summary>
     ''' A path beginning with "/", joined to a host name such as PaymentProviderServer, not a full
     ''' address.

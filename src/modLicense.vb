@@ -163,7 +163,7 @@ GetLicenseDetails_Error:
                 ' Seconds since the Unix epoch (from UTC now) minus the stored install time, over
                 ' 86400 seconds per day. For example, a difference of 8,640,000 seconds gives 100
                 ' days. Assigning to Integer rounds the quotient rather than truncating it.
-                dDays = (DateDiff(DateInterval.Second, #1/1/1970#, LocalToUTC(Now)) - dInstallDate) / 86400 ' days since installation
+                dDays = (DateDiff(DateInterval.Second, #1/1/1970#, CDate(LocalToUTC(Now))) - dInstallDate) / 86400 ' days since installation
                 ' Day 90 itself is still inside the window; only day 91 onwards is outside.
                 If dDays > 90 Then
                     IsWithinEvaluationWindow = False
