@@ -5,3 +5,13 @@ work=$here/run
 mkdir -p "$work"
 export MONO_IOMAP=all
 export FONTCONFIG_FILE=$here/stubs/fonts/fonts.conf
+# The payment server stand-in's certificate for localhost, made once and trusted for Mono.
+export DALDALIN_CERTIFICATE=$work/localhost.pfx
+if [ ! -f "$DALDALIN_CERTIFICATE" ]; then
+    openssl req -x509 -newkey rsa:2048 -nodes -days 3650 -subj /CN=localhost -addext subjectAltName=DNS:localhost \
+        -keyout "$work/localhost.key" -out "$work/localhost.pem" 2>/dev/null
+    # Mono cannot read OpenSSL 3's default PKCS#12.
+    openssl pkcs12 -export -legacy -in "$work/localhost.pem" -inkey "$work/localhost.key" -out "$DALDALIN_CERTIFICATE" -passout pass:
+fi
+cert-sync --user "$work/localhost.pem" >/dev/null
+export no_proxy=localhost

@@ -58,6 +58,16 @@ Friend Class Wizard
         Target.PerformClick()
     End Sub
 
+    ''' <summary>Types the buyer's details on the details step.</summary>
+    Public Sub FillDetails(Optional ByVal Password As String = "")
+        Form.txtPurchaser.Text = "Acme Mail Pty Ltd"
+        Form.txtAddress.Text = "1 Harbour Street"
+        Form.lstCountry.SelectedItem = "Australia"
+        Form.txtPostCode.Text = "2000"
+        Form.txtEmail.Text = "buyer@acme.example"
+        Form.txtPassword.Text = Password
+    End Sub
+
     ''' <summary>The text of the last message box.</summary>
     Public ReadOnly Property LastMessage As String
         Get
