@@ -5,7 +5,7 @@ Imports VB = Microsoft.VisualBasic
 Partial Friend Class fmLicenseRequest
 	Inherits System.Windows.Forms.Form
 
-	Private Sub lblProductMoreInfo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub lblProductMoreInfo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lblProductMoreInfo.Click
 		On Error Resume Next
 		
 		Dim sURL As Object

@@ -15,3 +15,9 @@ if [ ! -f "$DALDALIN_CERTIFICATE" ]; then
 fi
 cert-sync --user "$work/localhost.pem" >/dev/null
 export no_proxy=localhost
+# The browser stand-in, and the file where it records each address it is asked to open. Mono
+# 6.8 reaches it only through the shell-execute stand-in, which the mono commands preload.
+export PATH=$here/stubs/browser:$PATH
+export DALDALIN_BROWSER_LOG=$work/browser.log
+shell_execute=$work/libshellexecute.so
+gcc -shared -fPIC -o "$shell_execute" "$here/stubs/browser/shellexecute.c" -ldl

@@ -33,10 +33,7 @@ Public Class OrderTests
     <Fact>
     Public Sub CardOrderIsSentAndTheRefusalShown()
         Using Server As New PaymentServer(), Run As New Wizard()
-            Dim Form = Run.Start(Server.Port)
-            Run.Click(Form.CmdNext)
-            Run.FillDetails()
-            Run.Click(Form.CmdNext)
+            Dim Form = Run.StartAtProducts(Server)
 
             Assert.Equal("Step 2 of 4: Select Product", Form.lblStep.Text)
             Assert.Equal({"MEPRO"}, Form.lvwProducts.CheckedItems.Cast(Of ListViewItem).Select(Function(Item) CStr(Item.Tag)))
@@ -109,10 +106,7 @@ Public Class OrderTests
     <Fact>
     Public Sub FreeProductNeedsNoPaymentAndIsRefusedAsNone()
         Using Server As New PaymentServer(), Run As New Wizard()
-            Dim Form = Run.Start(Server.Port)
-            Run.Click(Form.CmdNext)
-            Run.FillDetails()
-            Run.Click(Form.CmdNext)
+            Dim Form = Run.StartAtProducts(Server)
             Form.lvwProducts.Items(0).Checked = False
             Form.lvwProducts.Items(2).Checked = True
             Run.Click(Form.CmdNext)
@@ -131,10 +125,7 @@ Public Class OrderTests
     Public Sub SubscriptionIsAskedBeforeAPerpetualPurchase(ByVal Answer As DialogResult, ByVal ModeAfter As Integer)
         Using Server As New PaymentServer(), Run As New Wizard()
             Wizard.SetValue(Wizard.Registration, "License Mode", 2)
-            Dim Form = Run.Start(Server.Port)
-            Run.Click(Form.CmdNext)
-            Run.FillDetails()
-            Run.Click(Form.CmdNext)
+            Dim Form = Run.StartAtProducts(Server)
             Run.Answers.Enqueue(Answer)
             Run.Click(Form.CmdNext)
 

@@ -1,4 +1,5 @@
 Imports System.Collections.Generic
+Imports System.Linq
 Imports System.Net
 Imports System.Net.Sockets
 Imports System.Reflection
@@ -26,6 +27,7 @@ Friend Class Wizard
         SetValue(Registration, "Product Code", 200)
         SetValue(Registration, "Product Version", 1)
         IO.File.Delete(IO.Path.Combine(DaldaLin.My.Application.Info.DirectoryPath, "ORDER.XML"))
+        IO.File.Delete(Environment.GetEnvironmentVariable("DALDALIN_BROWSER_LOG"))
     End Sub
 
     ''' <summary>Writes a registry value and flushes it, so that the native registry calls see it.</summary>
@@ -40,8 +42,18 @@ Friend Class Wizard
     Public Function Start(ByVal GatewayPort As Integer) As fmLicenseRequest
         WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & GatewayPort, True)
         Watcher.Start()
+        If Form IsNot Nothing Then Form.Dispose()
         Form = New fmLicenseRequest()
         Form.Show()
+        Return Form
+    End Function
+
+    ''' <summary>Starts the wizard on that payment server and buys as far as the product step.</summary>
+    Public Function StartAtProducts(ByVal Server As PaymentServer) As fmLicenseRequest
+        Start(Server.Port)
+        Click(Form.CmdNext)
+        FillDetails()
+        Click(Form.CmdNext)
         Return Form
     End Function
 
@@ -57,6 +69,23 @@ Friend Class Wizard
     Public Sub Click(ByVal Target As Button)
         Target.PerformClick()
     End Sub
+
+    ''' <summary>Clicks a label as a user does.</summary>
+    Public Sub Click(ByVal Target As Label)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Target, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>Clicks a link and gives the address that the browser was asked to open, waiting up to 5 s for it.</summary>
+    Public Function ClickLink(ByVal Link As Label) As String
+        Dim Log As String = Environment.GetEnvironmentVariable("DALDALIN_BROWSER_LOG")
+        Dim Before As Integer = If(IO.File.Exists(Log), IO.File.ReadAllLines(Log).Length, 0)
+        Click(Link)
+        For Attempt = 1 To 50
+            If IO.File.Exists(Log) AndAlso IO.File.ReadAllLines(Log).Length > Before Then Return IO.File.ReadAllLines(Log).Last()
+            Threading.Thread.Sleep(100)
+        Next
+        Return ""
+    End Function
 
     ''' <summary>Types the buyer's details on the details step.</summary>
     Public Sub FillDetails(Optional ByVal Password As String = "")
