@@ -17,4 +17,4 @@ trap 'kill $server' EXIT
 export http_proxy=http://127.0.0.1:8480
 sleep 1
 cd "$here/src/bin/Debug/net48"
-LD_PRELOAD=$shell_execute mono DaldaLin.exe "$@"
+env "${wizard_env[@]}" mono DaldaLin.exe "$@"

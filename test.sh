@@ -8,7 +8,7 @@ rm -rf "$work/test-registry"
 export MONO_REGISTRY_PATH=$work/test-registry
 runner=$(dotnet msbuild "$project" -getProperty:NuGetPackageRoot)xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
 status=0
-xvfb-run -a env LD_PRELOAD="$shell_execute" mono "$runner" "$here/tests/DaldaLin.Tests/bin/Debug/net48/DaldaLin.Tests.dll" -parallel none -noshadow "$@" | tee "$work/test.log" || status=$?
+xvfb-run -a env "${wizard_env[@]}" mono "$runner" "$here/tests/DaldaLin.Tests/bin/Debug/net48/DaldaLin.Tests.dll" -parallel none -noshadow "$@" | tee "$work/test.log" || status=$?
 # The closing line that CI reads: "N passed, N failed".
 grep -o 'Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*, Skipped: [0-9]*' "$work/test.log" | tail -1 |
     awk -F'[:,] *' '{ print $2 - $6 - $8 " passed, " $4 + $6 " failed, " $8 " skipped" }'
