@@ -16,7 +16,7 @@ Friend Class Wizard
     Public Const Registration As String = "SOFTWARE\Wow6432Node\CylaTia\CylaTia\Registration"
 
     Public ReadOnly Messages As New List(Of String)
-    ''' <summary>The buttons that the next message boxes get, in turn; OK or No once it is empty.</summary>
+    ''' <summary>The buttons that the next message boxes get, in turn; OK once it is empty (No to a question).</summary>
     Public ReadOnly Answers As New Queue(Of DialogResult)
     Public Form As fmLicenseRequest
     Private WithEvents Watcher As New Timer With {.Interval = 50}
