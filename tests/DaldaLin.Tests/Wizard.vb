@@ -81,7 +81,8 @@ Friend Class Wizard
         Dim Before As Integer = If(IO.File.Exists(Log), IO.File.ReadAllLines(Log).Length, 0)
         Click(Link)
         For Attempt = 1 To 50
-            If IO.File.Exists(Log) AndAlso IO.File.ReadAllLines(Log).Length > Before Then Return IO.File.ReadAllLines(Log).Last()
+            Dim Lines As String() = If(IO.File.Exists(Log), IO.File.ReadAllLines(Log), {})
+            If Lines.Length > Before Then Return Lines.Last()
             Threading.Thread.Sleep(100)
         Next
         Return ""
