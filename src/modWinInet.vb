@@ -21,8 +21,7 @@ Module modWinInet
             Dim SecurityProtocol As SslProtocols =
         SslProtocols.Default
             SecurityProtocol = SslProtocols.Tls11 Or
-        SslProtocols.Tls12 Or
-        SslProtocols.Default
+        SslProtocols.Tls12
 
 
             ServicePointManager.SecurityProtocol = CType(SecurityProtocol, SecurityProtocolType)

@@ -13,6 +13,7 @@ Public Class OrderTests
             Assert.True(Form.optRegAction(0).Checked)
             Assert.True(Form.optRegAction(0).Enabled And Form.optRegAction(1).Enabled And Form.optRegAction(2).Enabled)
             Assert.Contains("<LICENSECODE>200</LICENSECODE>", Server.Received("GETPAYMENTPROVIDER"))
+            Assert.False(Net.ServicePointManager.SecurityProtocol.HasFlag(Net.SecurityProtocolType.Ssl3))
         End Using
     End Sub
 
