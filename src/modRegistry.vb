@@ -38,19 +38,19 @@ Module modRegistry
     Public Const S_OK As Short = 0
 
     Public Declare Function GetComputerName Lib "kernel32" Alias "GetComputerNameA" (ByVal lpBuffer As String, ByRef nSize As Integer) As Integer
-    Public Declare Function RegOpenKeyEx Lib "advapi32.dll" Alias "RegOpenKeyExA" (ByVal hKey As Integer, ByVal lpSubKey As String, ByVal ulOptions As Integer, ByVal samDesired As Integer, ByRef phkResult As Integer) As Integer
+    Public Declare Function RegOpenKeyEx Lib "advapi32.dll" Alias "RegOpenKeyExA" (ByVal hKey As IntPtr, ByVal lpSubKey As String, ByVal ulOptions As Integer, ByVal samDesired As Integer, ByRef phkResult As IntPtr) As Integer
     ''' <summary>
     ''' The "A" entry points marshal strings as ANSI. The three RegQueryValueEx aliases differ only
     ''' in how lpData is passed: a null pointer, a string buffer or an Integer.
     ''' </summary>
-    Public Declare Function RegQueryValueExNULL Lib "advapi32.dll" Alias "RegQueryValueExA" (ByVal hKey As Integer, ByVal lpValueName As String, ByVal lpReserved As Integer, ByRef lpType As Integer, ByVal lpData As Integer, ByRef lpcbData As Integer) As Integer
-    Public Declare Function RegQueryValueExString Lib "advapi32.dll" Alias "RegQueryValueExA" (ByVal hKey As Integer, ByVal lpValueName As String, ByVal lpReserved As Integer, ByRef lpType As Integer, ByVal lpData As String, ByRef lpcbData As Integer) As Integer
-    Public Declare Function RegQueryValueExLong Lib "advapi32.dll" Alias "RegQueryValueExA" (ByVal hKey As Integer, ByVal lpValueName As String, ByVal lpReserved As Integer, ByRef lpType As Integer, ByRef lpData As Integer, ByRef lpcbData As Integer) As Integer
-    Public Declare Function RegCloseKey Lib "advapi32.dll" (ByVal hKey As Integer) As Integer
-    Public Declare Function RegCreateKeyEx Lib "advapi32" Alias "RegCreateKeyExA" (ByVal hKey As Integer, ByVal lpSubKey As String, ByVal Reserved As Integer, ByVal lpClass As String, ByVal dwOptions As Integer, ByVal samDesired As Integer, ByRef lpSecurityAttributes As SECURITY_ATTRIBUTES, ByRef phkResult As Integer, ByRef lpdwDisposition As Integer) As Integer
-    Public Declare Function RegQueryValueEx Lib "advapi32" Alias "RegQueryValueExA" (ByVal hKey As Integer, ByVal lpValueName As String, ByVal lpReserved As Integer, ByRef lpType As Integer, ByVal lpData As String, ByRef lpcbData As Integer) As Integer
-    Public Declare Function RegSetValueEx Lib "advapi32" Alias "RegSetValueExA" (ByVal hKey As Integer, ByVal lpValueName As String, ByVal Reserved As Integer, ByVal dwType As Integer, ByVal lpData As String, ByVal cbData As Integer) As Integer
-    Public Declare Function RegSetValueExLong Lib "advapi32.dll" Alias "RegSetValueExA" (ByVal hKey As Integer, ByVal lpValueName As String, ByVal Reserved As Integer, ByVal dwType As Integer, ByRef lpValue As Integer, ByVal cbData As Integer) As Integer
+    Public Declare Function RegQueryValueExNULL Lib "advapi32.dll" Alias "RegQueryValueExA" (ByVal hKey As IntPtr, ByVal lpValueName As String, ByVal lpReserved As Integer, ByRef lpType As Integer, ByVal lpData As Integer, ByRef lpcbData As Integer) As Integer
+    Public Declare Function RegQueryValueExString Lib "advapi32.dll" Alias "RegQueryValueExA" (ByVal hKey As IntPtr, ByVal lpValueName As String, ByVal lpReserved As Integer, ByRef lpType As Integer, ByVal lpData As String, ByRef lpcbData As Integer) As Integer
+    Public Declare Function RegQueryValueExLong Lib "advapi32.dll" Alias "RegQueryValueExA" (ByVal hKey As IntPtr, ByVal lpValueName As String, ByVal lpReserved As Integer, ByRef lpType As Integer, ByRef lpData As Integer, ByRef lpcbData As Integer) As Integer
+    Public Declare Function RegCloseKey Lib "advapi32.dll" (ByVal hKey As IntPtr) As Integer
+    Public Declare Function RegCreateKeyEx Lib "advapi32" Alias "RegCreateKeyExA" (ByVal hKey As IntPtr, ByVal lpSubKey As String, ByVal Reserved As Integer, ByVal lpClass As String, ByVal dwOptions As Integer, ByVal samDesired As Integer, ByRef lpSecurityAttributes As SECURITY_ATTRIBUTES, ByRef phkResult As IntPtr, ByRef lpdwDisposition As Integer) As Integer
+    Public Declare Function RegQueryValueEx Lib "advapi32" Alias "RegQueryValueExA" (ByVal hKey As IntPtr, ByVal lpValueName As String, ByVal lpReserved As Integer, ByRef lpType As Integer, ByVal lpData As String, ByRef lpcbData As Integer) As Integer
+    Public Declare Function RegSetValueEx Lib "advapi32" Alias "RegSetValueExA" (ByVal hKey As IntPtr, ByVal lpValueName As String, ByVal Reserved As Integer, ByVal dwType As Integer, ByVal lpData As String, ByVal cbData As Integer) As Integer
+    Public Declare Function RegSetValueExLong Lib "advapi32.dll" Alias "RegSetValueExA" (ByVal hKey As IntPtr, ByVal lpValueName As String, ByVal Reserved As Integer, ByVal dwType As Integer, ByRef lpValue As Integer, ByVal cbData As Integer) As Integer
     Public Structure SECURITY_ATTRIBUTES
         Dim nLength As Integer
         Dim lpSecurityDescriptor As Integer
@@ -78,7 +78,7 @@ Module modRegistry
             End If
         End If
 
-        Dim lRetVal As Integer, hKey As Integer, lLongData As Integer, lDataTypeValue As Integer, lValueLength As Integer
+        Dim lRetVal As Integer, hKey As IntPtr, lLongData As Integer, lDataTypeValue As Integer, lValueLength As Integer
         Dim sValue As String
 
         If Len(sHost) > 0 And UCase(sHost) <> "LOCALHOST" Then
@@ -233,7 +233,7 @@ Module modRegistry
         ' check for 64 bit architecture and set key node as required
         Dim sKeyNameInternal = sKeyName
 
-        ' Redirection here applies only under HKEY_LOCAL_MACHINE. GetKeyValue and the delete
+        ' Redirection here applies only under HKEY_LOCAL_MACHINE, as in GetKeyValue. The delete
         ' methods rewrite the path for any root.
         If (KeyRoot = modRegistry.HKEY_LOCAL_MACHINE) Then
             If (ProcessorArchitecture = 0) Then
@@ -277,7 +277,7 @@ Module modRegistry
         '             SubKeyRef  - SubKey to get pair for
         '   Outputs:  Returns Pair value if successful.
         ' --------------------------------------------------------
-        Dim hKey As Integer
+        Dim hKey As IntPtr
         Dim lResult As Integer
         Dim lValueType As Integer
         Dim strBuf As String
@@ -286,7 +286,7 @@ Module modRegistry
         ' check for 64 bit architecture and set key node as required
         Dim sKeyNameInternal = sKeyName
 
-        If (ProcessorArchitecture = 0) Then
+        If (ProcessorArchitecture = 0 And KeyRoot = modRegistry.HKEY_LOCAL_MACHINE) Then
             If (IntPtr.Size > 4) Then
                 sKeyNameInternal = Replace(sKeyNameInternal, "SOFTWARE\CylaTia", "SOFTWARE\Wow6432Node\CylaTia")
             End If
@@ -296,7 +296,7 @@ Module modRegistry
         Dim rvResult As String = ""
 
         ' Open the key and get it's handle
-        lResult = RegOpenKeyEx(KeyRoot, sKeyNameInternal, 0, KEY_ALL_ACCESS, hKey)
+        lResult = RegOpenKeyEx(KeyRoot, sKeyNameInternal, 0, KEY_READ, hKey)
 
         ' An unopenable key yields Nothing, not an empty string.
         If lResult <> modRegistry.ERROR_SUCCESS Then
@@ -319,8 +319,8 @@ Module modRegistry
             Exit Function
         Else
             ' Keeps only the text before the first Chr(0), so "abc" followed by nulls becomes
-            ' "abc". The later DWORD branch sees only the characters up to that point.
-            strBuf = Left(strBuf, InStr(strBuf, Chr(0)) - 1)
+            ' "abc". A DWORD keeps all the bytes that the query reported, zeros included.
+            strBuf = Left(strBuf, If(lValueType = modRegistry.REG_DWORD, lDataBufSize, InStr(strBuf, Chr(0)) - 1))
         End If
 
         Select Case lValueType
@@ -331,9 +331,9 @@ Module modRegistry
             Case modRegistry.REG_DWORD ' For dword (Integer) values
                 Dim i As Integer
                 ' Walks the buffer from the last character to the first and appends each
-                ' character's code in hex, then prefixes "&h" for formatting.
+                ' character's code as two hex digits, then prefixes "&h" for formatting.
                 For i = Len(strBuf) To 1 Step -1 ' The value returned by Windows is "big-endian" so we have to reverse the bytes here
-                    rvResult = rvResult & Hex(Asc(Mid(strBuf, i, 1)))
+                    rvResult = rvResult & Right("0" & Hex(Asc(Mid(strBuf, i, 1))), 2)
                 Next
                 rvResult = VB6.Format("&h" + rvResult, "")
         End Select
@@ -414,7 +414,7 @@ Module modRegistry
             End If
         End If
 
-        Dim hKey As Integer, tmp_val As Integer, lRetVal As Integer
+        Dim hKey As IntPtr, tmp_val As Integer, lRetVal As Integer
         ' Read requested registry value for the current host
         lRetVal = RegOpenKeyEx(HKEY_Root, sKeyName, 0, KEY_EXECUTE, hKey)
         ' Only ERROR_BADKEY (2) counts as missing. Access denied (8) or any other open failure
@@ -424,7 +424,7 @@ Module modRegistry
     End Function
 
     Public Function DeleteRegistryKey(ByVal NodeRoot As String, ByVal sKeyName As String, Optional ByVal ProcessorArchitecture As Integer = 0) As Integer
-        Dim lRetVal As Integer, hKey As Integer
+        Dim lRetVal As Integer, hKey As IntPtr
 
         On Error Resume Next
 
@@ -448,7 +448,7 @@ Module modRegistry
     End Function
 
     Public Function DeleteRegistryValue(ByVal sKeyName As String, ByVal szValueName As String, Optional ByVal ProcessorArchitecture As Integer = 0) As Integer
-        Dim lRetVal As Integer, hKey As Integer
+        Dim lRetVal As Integer, hKey As IntPtr
 
         On Error Resume Next
 
@@ -473,7 +473,7 @@ Module modRegistry
         On Error Resume Next
 
         Dim rvValue As String, lRetVal As Integer, sValue As String
-        Dim lDataTypeValue As Integer, lValueLength As Integer, hKey As Integer
+        Dim lDataTypeValue As Integer, lValueLength As Integer, hKey As IntPtr
 
         lRetVal = RegOpenKeyEx(HKEY_CLASSES_ROOT, sKeyName, 0, KEY_EXECUTE, hKey)
         lRetVal = RegQueryValueExNULL(hKey, szValueName, 0, lDataTypeValue, 0, lValueLength)

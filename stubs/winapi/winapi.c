@@ -3,7 +3,8 @@
  * (modConfig.vb, modRegistry.vb); built as libkernel32.so and libadvapi32.so beside DaldaLin.exe.
  * GetComputerNameA answers this machine's host name. The registry calls read the store that
  * Mono's Microsoft.Win32.Registry writes: $MONO_REGISTRY_PATH/<hive>/<key path in lower case>/
- * values.xml (Mono's machine store /etc/mono/registry when the variable is unset).
+ * values.xml (Mono's machine store /etc/mono/registry when the variable is unset), and the current
+ * user's under $HOME/.mono/registry, where Mono keeps it.
  */
 #include <ctype.h>
 #include <stdint.h>
@@ -38,22 +39,29 @@ int32_t GetComputerNameA(char *buffer, int32_t *size)
     return 1;
 }
 
-static const char *hive_folder(uint32_t root)
+/* A predefined root key is a 32-bit value sign-extended to the size of a pointer, as in Windows. */
+static const char *hive_folder(intptr_t root)
 {
     switch (root) {
-    case 0x80000000u: return "ClassesRoot";
-    case 0x80000001u: return "CurrentUser";
-    case 0x80000002u: return "LocalMachine";
-    case 0x80000003u: return "Users";
+    case (intptr_t)(int32_t)0x80000000u: return "ClassesRoot";
+    case (intptr_t)(int32_t)0x80000001u: return "CurrentUser";
+    case (intptr_t)(int32_t)0x80000002u: return "LocalMachine";
+    case (intptr_t)(int32_t)0x80000003u: return "Users";
     default: return NULL;
     }
 }
 
-int32_t RegOpenKeyExA(int32_t key, const char *sub_key, int32_t options, int32_t access, int32_t *result)
+int32_t RegOpenKeyExA(intptr_t key, const char *sub_key, int32_t options, int32_t access, intptr_t *result)
 {
     (void)options, (void)access;
-    const char *hive = hive_folder((uint32_t)key);
+    const char *hive = hive_folder(key);
     const char *store = getenv("MONO_REGISTRY_PATH") ? getenv("MONO_REGISTRY_PATH") : "/etc/mono/registry";
+    /* Mono keeps the current user's hive in the home folder, whatever MONO_REGISTRY_PATH says. */
+    char user_store[4096];
+    if (hive != NULL && strcmp(hive, "CurrentUser") == 0 && getenv("HOME") != NULL) {
+        snprintf(user_store, sizeof user_store, "%s/.mono/registry", getenv("HOME"));
+        store = user_store;
+    }
     *result = 0;
     if (hive == NULL || sub_key == NULL)
         return ERROR_INVALID_HANDLE;
@@ -76,7 +84,7 @@ int32_t RegOpenKeyExA(int32_t key, const char *sub_key, int32_t options, int32_t
     return ERROR_SUCCESS;
 }
 
-int32_t RegCloseKey(int32_t key)
+int32_t RegCloseKey(intptr_t key)
 {
     if (key < 1 || key > MAX_KEYS || open_keys[key - 1] == NULL)
         return ERROR_INVALID_HANDLE;
@@ -121,7 +129,7 @@ static char *read_file(const char *path)
     return text;
 }
 
-int32_t RegQueryValueExA(int32_t key, const char *value_name, int32_t reserved, int32_t *type, void *data, int32_t *data_size)
+int32_t RegQueryValueExA(intptr_t key, const char *value_name, int32_t reserved, int32_t *type, void *data, int32_t *data_size)
 {
     (void)reserved;
     if (key < 1 || key > MAX_KEYS || open_keys[key - 1] == NULL)
