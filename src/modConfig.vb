@@ -106,8 +106,8 @@ Module modConfig
 
         Operation = "open"
         LaunchThis = DocumentName
-        Params = CStr(0)
-        Dir = CStr(0)
+        Params = vbNullString
+        Dir = vbNullString
 
         Dummy = ShellExecute(hwnd, Operation, LaunchThis, Params, Dir, 1)
 

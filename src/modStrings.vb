@@ -17,7 +17,7 @@ Module modStrings
 
     'Returns the leading zeros for a string
     Public Function LeadingZeros(ByRef ExpectedLen As Short, ByRef ActualLen As Short) As String
-        Return New String("0"c, ExpectedLen - ActualLen)
+        Return New String("0"c, Math.Max(ExpectedLen - ActualLen, 0))
     End Function
 
     'Get the substring data by delimiting with start & end strings

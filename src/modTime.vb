@@ -31,6 +31,10 @@ Module modTime
     Private Declare Function SystemTimeToFileTime Lib "kernel32" ( _
             ByRef lpSystemTime As SYSTEMTIME, _
             ByRef lpFileTime As FILETIME) As Integer
+    Private Declare Function SystemTimeToTzSpecificLocalTime Lib "kernel32" ( _
+            ByVal lpTimeZoneInformation As IntPtr, _
+            ByRef lpUniversalTime As SYSTEMTIME, _
+            ByRef lpLocalTime As SYSTEMTIME) As Integer
 
 
     Private Sub DateToSystemTime(the_date As Date, ByRef system_time As SYSTEMTIME)
@@ -75,6 +79,7 @@ Module modTime
         Dim local_ft As FILETIME
         Dim utc_ft As FILETIME
         Dim utc_st As SYSTEMTIME
+        Dim local_st As SYSTEMTIME
 
         dTemp = dUTCDate
 
@@ -82,8 +87,10 @@ Module modTime
         DateToSystemTime(dTemp, utc_st)
         SystemTimeToFileTime(utc_st, utc_ft)
 
-        ' Convert from UTC to local.
-        FileTimeToLocalFileTime(utc_ft, local_ft)
+        ' Convert from UTC to local, with the daylight saving in force on that date.
+        FileTimeToSystemTime(utc_ft, utc_st)
+        SystemTimeToTzSpecificLocalTime(IntPtr.Zero, utc_st, local_st)
+        SystemTimeToFileTime(local_st, local_ft)
 
         ' Convert the local time into a DateTime.
         FileTimeToSystemTime(local_ft, utc_st)

@@ -15,4 +15,10 @@ Public Class ModuleTests
         Assert.Equal("abc", DaldaLin.GetKeyValue(DaldaLin.HKEY_CURRENT_USER, "SOFTWARE\CylaTia\CylaTia", "Name"))
     End Sub
 
+    <Fact>
+    Public Sub NoLeadingZerosForAValueAlreadyWide()
+        Assert.Equal("000", DaldaLin.LeadingZeros(5, 2))
+        Assert.Equal("", DaldaLin.LeadingZeros(2, 5))
+    End Sub
+
 End Class
