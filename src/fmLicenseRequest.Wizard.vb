@@ -224,7 +224,7 @@ Partial Friend Class fmLicenseRequest
 	' Someone clicks BACK
     Private Sub CmdBack_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdBack.Click
 		If StepNumber > 1 Then
-			If StepNumber = 5 And gPaymentMethod = 4 Then
+			If StepNumber = 5 And gPaymentMethod = REQUESTLICENSEKEY Then
 				StepNumber = StepNumber - 3
 			Else
 				StepNumber = StepNumber - 1
@@ -280,7 +280,7 @@ Partial Friend Class fmLicenseRequest
 		sPayload = sPayload & "<DISTRIBUTOR>" & FormatAsHTML(GetDistributorCode()) & "</DISTRIBUTOR>"
 		sPayload = sPayload & "</GETPAYMENTPROVIDER>"
 		
-		ServerResponse = PostInfo(PaymentProviderServer, "/payment/default.asp?Data=" & sPayload, "")
+		ServerResponse = PostInfo(PaymentProviderServer, PaymentProviderURL & "?Data=" & sPayload, "")
 		
 		If InStr(1, ServerResponse, "<SUCCESS>") Then
             PaymentServer = GetXMLTag(ServerResponse, "SERVER")

@@ -101,7 +101,7 @@ Partial Friend Class fmLicenseRequest
 				End If
 				
 				If Not FormValidationError Then
-					gPaymentMethod = 4
+					gPaymentMethod = REQUESTLICENSEKEY
 					StepNumber = StepNumber + 2
 				End If
 			Case 5
@@ -291,7 +291,7 @@ Partial Friend Class fmLicenseRequest
 	Private Sub CmdNext_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdNext.Click
 		Dim GetLicense As Boolean
 		If optRegAction(2).Checked Then
-			gPaymentMethod = 4
+			gPaymentMethod = REQUESTLICENSEKEY
 			gPaymentMethodDescription = "Request License Key"
 		End If
 		If StepNumber <> 1 Then
@@ -310,7 +310,7 @@ Partial Friend Class fmLicenseRequest
 			End If
 		End If
 		If Not GetLicense Then
-			If StepNumber < 6 Then StepNumber = StepNumber + 1
+			If StepNumber < MaxSteps Then StepNumber = StepNumber + 1
 			ProcessStep()
 		End If
 	End Sub
