@@ -6,7 +6,7 @@ Partial Friend Class fmLicenseRequest
 		
 		Dim Result As String
 		Dim Item As System.Windows.Forms.ListViewItem
-		Dim iIndex, i As Integer
+		Dim ProductCount, i As Integer
 		
 		Select Case StepNumber
 			Case 2
@@ -44,8 +44,8 @@ Partial Friend Class fmLicenseRequest
 				lvwProducts.Items.Clear()
 				
 				If InStr(1, Result, "SUCCESS", CompareMethod.Binary) >= 1 Then
-					iIndex = CInt(GetXMLTag(Result, "COUNT"))
-					For i = 1 To iIndex
+					ProductCount = CInt(GetXMLTag(Result, "COUNT"))
+					For i = 1 To ProductCount
 						Item = lvwProducts.Items.Add(GetXMLTag(Result, "PRODUCT_" & i & "_NAME"))
 						
 						' Check if the product is already added to the listview.

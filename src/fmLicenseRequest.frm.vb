@@ -289,27 +289,27 @@ Partial Friend Class fmLicenseRequest
 	End Sub
 	
 	Private Sub CmdNext_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdNext.Click
-		Dim GetLicense As Boolean
+		Dim FormValidationError As Boolean
 		If optRegAction(2).Checked Then
 			gPaymentMethod = REQUESTLICENSEKEY
 			gPaymentMethodDescription = "Request License Key"
 		End If
 		If StepNumber <> 1 Then
 			If optRegAction(1).Checked Then
-				ExecuteManualWizard(GetLicense)
+				ExecuteManualWizard(FormValidationError)
 			ElseIf optRegAction(2).Checked Then 
-				ExecuteRegistrationWizard(GetLicense)
+				ExecuteRegistrationWizard(FormValidationError)
 			ElseIf Len(DistributorCode) > 0 Then 
 				If CanUpgradeLicense Then
-					ExecutePaymentWizard(GetLicense)
+					ExecutePaymentWizard(FormValidationError)
 				Else
-					ExecuteDistributorWizard(GetLicense)
+					ExecuteDistributorWizard(FormValidationError)
 				End If
 			Else
-				ExecutePaymentWizard(GetLicense)
+				ExecutePaymentWizard(FormValidationError)
 			End If
 		End If
-		If Not GetLicense Then
+		If Not FormValidationError Then
 			If StepNumber < MaxSteps Then StepNumber = StepNumber + 1
 			ProcessStep()
 		End If
