@@ -164,14 +164,11 @@ Partial Friend Class fmLicenseRequest
 	End Sub
 	
 	Private Sub fmLicenseRequest_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-		Dim Cancel As Boolean = eventArgs.Cancel
-		Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
-		Select Case UnloadMode
+		Select Case eventArgs.CloseReason
 			Case System.Windows.Forms.CloseReason.WindowsShutDown
 			Case System.Windows.Forms.CloseReason.None
-				Cancel = Not AbortWizard()
+				eventArgs.Cancel = Not AbortWizard()
 		End Select
-		eventArgs.Cancel = Cancel
 	End Sub
 	
 	' Save data to an XML file
@@ -228,7 +225,6 @@ SaveDataERR:
 	Public Function LoadData()
 		
 		Dim Result As String = ""
-		Dim tmpString As String
 		
 		Dim intfile As Integer
 		
@@ -238,8 +234,7 @@ SaveDataERR:
 		
 		If Err.Number = 0 Then
 			Do While Not (EOF(intfile))
-				tmpString = LineInput(intfile)
-				Result = Result & tmpString & vbNewLine
+				Result = Result & LineInput(intfile) & vbNewLine
 			Loop 
 			
 			FileClose(intfile)

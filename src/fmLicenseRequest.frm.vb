@@ -149,12 +149,9 @@ Partial Friend Class fmLicenseRequest
 				End If
 			Case 3
 				Dim Amount As Double
-				Dim ListView As System.Windows.Forms.ListView
 				Dim i As Short
 				Dim lvwItem As System.Windows.Forms.ListViewItem
 				Dim PriceAmount As String
-				Dim PriceValue As String
-				Dim PriceAmtValue As Double
 				
 				' There's a bug in Windows that does not allow the validation of the item
 				' price in a listview if the login user's price is not "US". This forces
@@ -166,24 +163,21 @@ Partial Friend Class fmLicenseRequest
 				' Tag 2 - Validate product selected
 				'
 				Amount = 0.0#
-				ListView = lvwProducts
-				For i = 1 To ListView.Items.Count
-					If ListView.Items.Item(i - 1).Checked Then
+				For i = 1 To lvwProducts.Items.Count
+					If lvwProducts.Items.Item(i - 1).Checked Then
 						If SelectedProductCode.Length > 0 Then SelectedProductCode = SelectedProductCode & ","
-						SelectedProductCode = SelectedProductCode & ListView.Items.Item(i - 1).Tag
-						PriceAmount = ListView.Items.Item(i - 1).SubItems(2).Text
-						PriceValue = PriceAmount.Substring(1)
-						PriceAmtValue = CDbl(PriceValue)
-						Amount = Amount + PriceAmtValue
+						SelectedProductCode = SelectedProductCode & lvwProducts.Items.Item(i - 1).Tag
+						PriceAmount = lvwProducts.Items.Item(i - 1).SubItems(2).Text
+						Amount = Amount + CDbl(PriceAmount.Substring(1))
 						' Add to the invoice summary
-						lvwItem = InvoiceDisplay.Items.Add(ListView.Items.Item(i - 1).Text)
+						lvwItem = InvoiceDisplay.Items.Add(lvwProducts.Items.Item(i - 1).Text)
 						If lvwItem.SubItems.Count > 1 Then
 							lvwItem.SubItems.Item(1).Text = PriceAmount
 						Else
 							lvwItem.SubItems.Insert(1, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, PriceAmount))
 						End If
 						Basket = Basket & "<item>"
-						Basket = Basket & "<product>" & ListView.Items.Item(i - 1).Tag & "</product>"
+						Basket = Basket & "<product>" & lvwProducts.Items.Item(i - 1).Tag & "</product>"
 						Basket = Basket & "<quantity>1</quantity>"
 						Basket = Basket & "</item>"
 					End If
@@ -381,7 +375,7 @@ Partial Friend Class fmLicenseRequest
 				If UseSSL Then
 					WebResult = modWinInet.SecurePostInfo(PaymentServer, PaymentURL & "?Data=" & RegisterData, "")
 				Else
-					WebResult = modWinInet.PostInfo(PaymentServer, "" & PaymentURL & "?Data=" & RegisterData, "")
+					WebResult = modWinInet.PostInfo(PaymentServer, PaymentURL & "?Data=" & RegisterData, "")
 				End If
 				' Clear the listview control
 				lvwProducts.Items.Clear()
@@ -446,9 +440,9 @@ Partial Friend Class fmLicenseRequest
 				RegisterData = RegisterData & "<SELECTEDPRODUCT>" & SelectedProduct & "</SELECTEDPRODUCT>"
 				RegisterData = RegisterData & "</PRODUCTINFO>"
 				If UseSSL Then
-					WebResult = modWinInet.SecurePostInfo(PaymentServer, "" & PaymentURL & "?Data=" & RegisterData, "")
+					WebResult = modWinInet.SecurePostInfo(PaymentServer, PaymentURL & "?Data=" & RegisterData, "")
 				Else
-					WebResult = modWinInet.PostInfo(PaymentServer, "" & PaymentURL & "?Data=" & RegisterData, "")
+					WebResult = modWinInet.PostInfo(PaymentServer, PaymentURL & "?Data=" & RegisterData, "")
 				End If
 				If InStr(1, WebResult, "SUCCESS", CompareMethod.Text) >= 1 Then
 					LicenseMode = GetXMLTag(WebResult, "LICENSEMODE")
