@@ -95,25 +95,7 @@ Module modConfig
 
     Public Function LaunchDocument(ByRef DocumentName As String) As Integer
 
-        Dim hwnd As Integer
-        Dim LaunchThis As String
-        Dim Operation As String
-        Dim Dir As String
-        Dim Params As String
-        Dim Dummy As Integer
-
-        hwnd = 0
-
-        Operation = "open"
-        LaunchThis = DocumentName
-        Params = vbNullString
-        Dir = vbNullString
-
-        Dummy = ShellExecute(hwnd, Operation, LaunchThis, Params, Dir, 1)
-
-        LaunchDocument = Dummy
-
-        Exit Function
+        LaunchDocument = ShellExecute(0, "open", DocumentName, vbNullString, vbNullString, 1)
 
     End Function
 

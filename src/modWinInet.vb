@@ -18,13 +18,7 @@ Module modWinInet
         Dim response As String = String.Empty
 
         Try
-            Dim SecurityProtocol As SslProtocols =
-        SslProtocols.Default
-            SecurityProtocol = SslProtocols.Tls11 Or
-        SslProtocols.Tls12
-
-
-            ServicePointManager.SecurityProtocol = CType(SecurityProtocol, SecurityProtocolType)
+            ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
 
             Dim request As WebRequest = WebRequest.Create(Url)
             request.Method = "POST"
