@@ -187,15 +187,11 @@ Partial Friend Class fmLicenseRequest
 	End Function
 	
 	Function GetProductCode() As String
-		Dim iProductCode As Integer
-		iProductCode = GetInstalledProductCode()
-		GetProductCode = GetProductCodeByLicenseCode(iProductCode)
+		GetProductCode = GetProductCodeByLicenseCode(GetInstalledProductCode())
 	End Function
 	
 	Function GetProductString() As String
-		Dim iProductCode As Integer
-		iProductCode = GetInstalledProductCode()
-		GetProductString = GetProductDetailsByLicenseCode(iProductCode)
+		GetProductString = GetProductDetailsByLicenseCode(GetInstalledProductCode())
 	End Function
 	
 	Function GetLicenseKeyProduct(ByRef sLicenseKey As String) As String
