@@ -8,10 +8,6 @@ Partial Friend Class fmLicenseRequest
     ' This variable should be set to wherever the payment server is
 	Private Const PaymentProviderServer As String = "www.vendor-portal.example"
 
-    ' We use this to track how "deep" we are in our registration wizard, logically speaking
-
-    ' Transaction Amount
-
     ' Called to strip out tag delimiters from a string
     ' (to "HEXify" CRLFs to be preserved in
     ' HTML)

@@ -107,7 +107,9 @@ Option Explicit On
     Const PaymentProviderURL As String = "/payment/default.asp"
 
     'Variables
+    ' We use this to track how "deep" we are in our registration wizard, logically speaking
     Dim StepNumber As Integer
+    ' Transaction Amount
     Dim TRXAmount As Double
     Dim TRXDiscount As Double
     Dim mPaymentResult As Integer
