@@ -76,25 +76,19 @@ Module modTime
     Public Function UTCToLocal(ByRef dUTCDate As Date) As String
 
         Dim dTemp As Date
-        Dim local_ft As FILETIME
-        Dim utc_ft As FILETIME
         Dim utc_st As SYSTEMTIME
         Dim local_st As SYSTEMTIME
 
         dTemp = dUTCDate
 
-        ' Convert UTC to a FILETIME.
+        ' Convert UTC to a SYSTEMTIME.
         DateToSystemTime(dTemp, utc_st)
-        SystemTimeToFileTime(utc_st, utc_ft)
 
         ' Convert from UTC to local, with the daylight saving in force on that date.
-        FileTimeToSystemTime(utc_ft, utc_st)
         SystemTimeToTzSpecificLocalTime(IntPtr.Zero, utc_st, local_st)
-        SystemTimeToFileTime(local_st, local_ft)
 
         ' Convert the local time into a DateTime.
-        FileTimeToSystemTime(local_ft, utc_st)
-        SystemTimeToDate(utc_st, dTemp)
+        SystemTimeToDate(local_st, dTemp)
 
         UTCToLocal = VB6.Format(dTemp)
 
